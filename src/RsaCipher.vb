@@ -91,10 +91,35 @@ Partial Friend NotInheritable Class RsaCipher
         pu = System.Text.Encoding.UTF8.GetBytes(publicKey)
 
         ' Invalid Base64 throws FormatException, which is not caught here.
-        pc = Convert.FromBase64String(partnerCheckSumDigestBase64.Replace(" "c, "+"c))
+        pc = System.Convert.FromBase64String(partnerCheckSumDigestBase64.Replace(" "c, "+"c))
         'Line above restores plus signs that URL decoding turned into spaces
 
         Return VerifyViaHost(plaintext, pu, pc)
+
+    End Function
+
+    ''' <summary>
+    ''' PKCS#1 v1.5 encryption with the public key given as XML.
+    ''' </summary>
+    Public Shared Function EncryptViaHost(ByVal binary As Byte(), ByVal publicKey As String) As Byte()
+
+        Using o As New RSACryptoServiceProvider
+            o.FromXmlString(publicKey)
+            Return o.Encrypt(binary, False)
+        End Using
+
+    End Function
+
+    ''' <summary>
+    ''' Checks a PKCS#1 v1.5 signature over the SHA-256 of the text's UTF-8 bytes. The key is the
+    ''' UTF-8 bytes of its XML.
+    ''' </summary>
+    Public Shared Function VerifyViaHost(ByVal plaintext As String, ByVal publicKey As Byte(), ByVal signature As Byte()) As Boolean
+
+        Using o As New RSACryptoServiceProvider
+            o.FromXmlString(System.Text.Encoding.UTF8.GetString(publicKey))
+            Return o.VerifyData(System.Text.Encoding.UTF8.GetBytes(plaintext), signature, HashAlgorithmName.SHA256, RSASignaturePadding.Pkcs1)
+        End Using
 
     End Function
 

@@ -413,7 +413,7 @@ Namespace EasyIntegration
     ''' <remarks></remarks>
     Public Overloads Function ShowRegistrationForm(Owner As Form, Optional ByVal Title As String = "", Optional ByVal BuyNowURL As String = "", Optional ByVal Icon As Image = Nothing, Optional ByVal HideAdvancedOptions As Boolean = False) As DialogResult
       ' The arguments are stored in RegistrationFormConfig, so they carry over to later calls of
-      ' the parameterless overload. SetDisableOnlineActivation is not called in this overload.
+      ' the parameterless overload.
       Dim form As New RegistrationForm
       Me.RegistrationFormConfig.Title = Title
       Me.RegistrationFormConfig.Owner = Owner
@@ -437,6 +437,7 @@ Namespace EasyIntegration
         form.Panel4.Visible = False
       End If
 
+      form.SetDisableOnlineActivation(Me.RegistrationFormConfig.DisableAutomaticOnlineActivation)
       form.Owner = Me.RegistrationFormConfig.Owner
       form.SetLicensingInterface(Me)
       form.SetTranslations(Me.RegistrationFormTranslations)
