@@ -1,0 +1,69 @@
+Public Class LibraryTests
+  Inherits RegistryTest
+
+  <Fact>
+  Public Sub SetsUpFromAnEncryptedChunk()
+    Dim chunk As TLLInitChunk = NewChunk()
+    Dim bytes As Byte() = Encrypt(ToJson(chunk), "chunk key")
+    Assert.ThrowsAny(Of Exception)(Function() New TLLInterface(bytes, "wrong key"))
+
+    Dim licensing As New TLLInterface(bytes, "chunk key")
+    Assert.Contains(chunk.ProductID, ToJson(licensing.InitChunk))
+    Assert.Equal(ToJson(chunk), ToJson(licensing.InitChunk))
+    Assert.Equal("No license found", licensing.LastVerificationResult)
+    Dim twice As Exception = Assert.Throws(Of Exception)(Sub() licensing.ComInitializeBytes(bytes, "chunk key"))
+    Assert.Equal("This library cannot be initialized twice", twice.Message)
+  End Sub
+
+  <Fact>
+  Public Sub SetsUpFromAChunkObjectAndDpiAwareness()
+    Dim chunk As TLLInitChunk = NewChunk()
+    Dim licensing As New TLLInterface(chunk, MakeAppDPIAware:=True)
+    Assert.Same(chunk, licensing.InitChunk)
+    Assert.Equal("No license found", licensing.LastVerificationResult)
+    Assert.Throws(Of Exception)(Sub() licensing.ComInitializeObj(chunk))
+  End Sub
+
+  <Fact>
+  Public Sub StoredBytesThatAreNoLicenseAreReportedAndDeleted()
+    Dim chunk As TLLInitChunk = NewChunk()
+    Dim licensing As New TLLInterface(chunk)
+    Store(chunk, New Byte() {1, 2, 3})
+    Assert.False(licensing.IsLicenseValid())
+    Assert.NotEqual("No license found", licensing.LastVerificationResult)
+    Assert.NotEmpty(licensing.LastVerificationResult)
+    Assert.Null(licensing.MyLicense)
+
+    Assert.True(licensing.DeleteLicenseInRegistry())
+    Assert.Null(StoredValue(chunk))
+    Assert.False(licensing.DeleteLicenseInRegistry())
+  End Sub
+
+  <Fact>
+  Public Sub RegisterRefusesWhatIsNoLicense()
+    Dim chunk As TLLInitChunk = NewChunk()
+    Dim licensing As New TLLInterface(chunk)
+    Assert.NotEqual("SUCCESS", licensing.Register("not a license"))
+    Dim file As String = IO.Path.GetTempFileName()
+    IO.File.WriteAllText(file, "not a license")
+    Assert.NotEqual("SUCCESS", licensing.Register(file))
+    IO.File.Delete(file)
+
+    Using otherKey As New RSACryptoServiceProvider(1024)
+      Dim text As String = "Name=Test" & vbLf & "KeyType=DEMO"
+      Dim signature As Byte() = otherKey.SignData(Encoding.UTF8.GetBytes(text), HashAlgorithmName.SHA256, RSASignaturePadding.Pkcs1)
+      Dim license As String = Convert.ToBase64String(Encrypt(text & vbLf & Convert.ToBase64String(signature), ObfuscationPass))
+      Assert.Equal("The license signature does not match", licensing.Register(license))
+    End Using
+    Assert.Null(StoredValue(chunk))
+  End Sub
+
+  <Fact>
+  Public Sub HardwareIdHasALetterOrDigitPerHashByteAndFollowsTheSalt()
+    Dim licensing As New TLLInterface(NewChunk())
+    Dim id As String = licensing.GetActualHardwareID()
+    Assert.Matches("^[A-Z0-8]{32}$", id)
+    licensing.HWID.HardwareIDSalt = "another salt"
+    Assert.NotEqual(id, licensing.GetActualHardwareID())
+  End Sub
+End Class
