@@ -44,16 +44,20 @@ Public Class LibraryTests
     Dim chunk As TLLInitChunk = NewChunk()
     Dim licensing As New TLLInterface(chunk)
     Assert.NotEqual("SUCCESS", licensing.Register("not a license"))
-    Dim file As String = IO.Path.GetTempFileName()
-    IO.File.WriteAllText(file, "not a license")
-    Assert.NotEqual("SUCCESS", licensing.Register(file))
-    IO.File.Delete(file)
 
+    ' Encrypted right, but signed by a key other than the chunk's: as text, and as a file of
+    ' text or of bytes.
     Using otherKey As New RSACryptoServiceProvider(1024)
       Dim text As String = "Name=Test" & vbLf & "KeyType=DEMO"
       Dim signature As Byte() = otherKey.SignData(Encoding.UTF8.GetBytes(text), HashAlgorithmName.SHA256, RSASignaturePadding.Pkcs1)
-      Dim license As String = Convert.ToBase64String(Encrypt(text & vbLf & Convert.ToBase64String(signature), ObfuscationPass))
-      Assert.Equal("The license signature does not match", licensing.Register(license))
+      Dim license As Byte() = Encrypt(text & vbLf & Convert.ToBase64String(signature), ObfuscationPass)
+      Assert.Equal("The license signature does not match", licensing.Register(Convert.ToBase64String(license)))
+      Dim file As String = IO.Path.GetTempFileName()
+      IO.File.WriteAllText(file, Convert.ToBase64String(license))
+      Assert.Equal("The license signature does not match", licensing.Register(file))
+      IO.File.WriteAllBytes(file, license)
+      Assert.Equal("The license signature does not match", licensing.Register(file))
+      IO.File.Delete(file)
     End Using
     Assert.Null(StoredValue(chunk))
   End Sub
