@@ -43,7 +43,12 @@ Partial Friend NotInheritable Class RsaKeyPair
         Dim x As New Security.Cryptography.RSACryptoServiceProvider
         'REFER: http://www.obviex.com/samples/encryption.aspx#RSA_Explained
 
-        x.FromXmlString(Me._privateKeyXml)
+        Try
+            x.FromXmlString(Me._privateKeyXml)
+        Catch
+            x.Dispose()
+            Throw
+        End Try
 
         Return x
     End Function
@@ -93,7 +98,7 @@ Partial Friend NotInheritable Class RsaKeyPair
                 tempKP.PrivateKeyXml = tempRSA.ToXmlString(True)
                 ' ToXmlString(False) holds only modulus and exponent, while ToXmlString(True) adds
                 ' the private parameters.
-                tempKP.Tag = tempRSA.ToXmlString(False)
+                tempKP.PublicKeyXml = tempRSA.ToXmlString(False)
 
                 Return tempKP
             End Using 'tempRSA

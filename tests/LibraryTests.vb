@@ -70,4 +70,11 @@ Public Class LibraryTests
     licensing.HWID.HardwareIDSalt = "another salt"
     Assert.NotEqual(id, licensing.GetActualHardwareID())
   End Sub
+
+  <Fact>
+  Public Sub GeneratedKeyPairEncryptsWithItsPublicKey()
+    Dim pair As RsaKeyPair = RsaKeyPair.GenerateKeyPair(KeySize.Bits1024)
+    Dim cipher As CipherResult = RsaCipher.EncryptText("abc", pair.PublicKeyXml)
+    Assert.Equal("abc", Encoding.Unicode.GetString(RsaCipher.DecryptBytes(cipher.Bytes, pair.PrivateKeyXml).Bytes))
+  End Sub
 End Class
