@@ -27,15 +27,16 @@ Partial Friend NotInheritable Class RsaCipher
     Public Shared Function EncryptBytes(ByVal binary As Byte(), ByVal publicKey As String) As CipherResult
 
         Try
-            Dim o As New RSACryptoServiceProvider
+            Using o As New RSACryptoServiceProvider
 
-            ' The XML may hold only the public part, and ExportParameters(False) takes just that.
-            o.FromXmlString(publicKey)
+                ' The XML may hold only the public part, and ExportParameters(False) takes just that.
+                o.FromXmlString(publicKey)
 
-            ' False selects PKCS#1 v1.5 padding, which limits input to the modulus bytes minus 11.
-            ' For example, a 1024-bit key takes at most 117 bytes, about 58 UTF-16 characters. The
-            ' output is always modulus-sized.
-            Return New CipherResult(RSAEncrypt(binary, o.ExportParameters(False), False))
+                ' False selects PKCS#1 v1.5 padding, which limits input to the modulus bytes minus 11.
+                ' For example, a 1024-bit key takes at most 117 bytes, about 58 UTF-16 characters. The
+                ' output is always modulus-sized.
+                Return New CipherResult(RSAEncrypt(binary, o.ExportParameters(False), False))
+            End Using
 
         Catch ex As Exception
             Throw New Exception("Public key encryption error: " & ex.Message, ex)
@@ -47,13 +48,14 @@ Partial Friend NotInheritable Class RsaCipher
     Public Shared Function DecryptBytes(ByVal binary As Byte(), ByVal privateKey As String) As CipherResult
 
         Try
-            Dim o As New RSACryptoServiceProvider
+            Using o As New RSACryptoServiceProvider
 
-            o.FromXmlString(privateKey)
+                o.FromXmlString(privateKey)
 
-            ' ExportParameters(True) needs the private parameters, so a public-only key fails
-            ' here. The padding must match the False used for encryption.
-            Return New CipherResult(RSADecrypt(binary, o.ExportParameters(True), False))
+                ' ExportParameters(True) needs the private parameters, so a public-only key fails
+                ' here. The padding must match the False used for encryption.
+                Return New CipherResult(RSADecrypt(binary, o.ExportParameters(True), False))
+            End Using
 
         Catch ex As Exception
             Throw New Exception("Private key decryption error: " & ex.Message, ex)
