@@ -101,14 +101,11 @@ Partial Friend NotInheritable Class RsaCipher
     End Function
 
     ''' <summary>
-    ''' PKCS#1 v1.5 encryption with the public key given as XML.
+    ''' PKCS#1 v1.5 encryption with the public key given as XML, through EncryptBytes.
     ''' </summary>
     Public Shared Function EncryptViaHost(ByVal binary As Byte(), ByVal publicKey As String) As Byte()
 
-        Using o As New RSACryptoServiceProvider
-            o.FromXmlString(publicKey)
-            Return o.Encrypt(binary, False)
-        End Using
+        Return RsaCipher.EncryptBytes(binary, publicKey).Bytes
 
     End Function
 
