@@ -16,8 +16,8 @@ Namespace EasyIntegration
     ''' True until a ComInitialize method finishes. The guard in those methods throws once it is
     ''' False.
     ''' </summary>
-    Private bComInitializeCalled As Boolean = True
-    Private bcomInitChunk As TLLInitChunk = Nothing
+    Private _canInitialize As Boolean = True
+    Private _initChunk As TLLInitChunk = Nothing
     ''' <summary>
     ''' Get the hardware ID of this computer
     ''' </summary>
@@ -124,7 +124,7 @@ Namespace EasyIntegration
     ''' </summary>
     Public ReadOnly Property InitChunk As TLLInitChunk
       Get
-        Return Me.bcomInitChunk
+        Return Me._initChunk
       End Get
     End Property
 
@@ -137,18 +137,18 @@ Namespace EasyIntegration
     Public Sub ComInitializeObj(ByVal chunk As TLLInitChunk)
       ' The flag is cleared only after IsLicenseValid returns. If anything above throws,
       ' initialization can be tried again.
-      If Not Me.bComInitializeCalled Then
+      If Not Me._canInitialize Then
         Throw New System.Exception("This library cannot be initialized twice")
       End If
-      Me.bcomInitChunk = chunk
+      Me._initChunk = chunk
       ' The key and password must be in place before IsLicenseValid, which verifies with them.
-      Me.LicenseVerificator.SetPublicKey(Me.bcomInitChunk.PublicKey)
-      Me.LicenseVerificator.ObfuscationPassword = Me.bcomInitChunk.ObfuscationPass
+      Me.LicenseVerificator.SetPublicKey(Me._initChunk.PublicKey)
+      Me.LicenseVerificator.ObfuscationPassword = Me._initChunk.ObfuscationPass
       Me.SetDeveloperLicense()
       'set the developer license
       'Now check if license is valid
       Me.IsLicenseValid()
-      Me.bComInitializeCalled = False
+      Me._canInitialize = False
     End Sub
     ''' <summary>
     ''' Initialize the object from an encrypted byte-array chunk. This is to be called
@@ -162,7 +162,7 @@ Namespace EasyIntegration
     ''' </param>
     ''' <remarks></remarks>
     Public Sub ComInitializeBytes(ByVal initchunk() As Byte, Optional ByVal ChunkKey As String = "CHUNK_KEY_PLACEHOLDER")
-      If Not Me.bComInitializeCalled Then
+      If Not Me._canInitialize Then
         Throw New System.Exception("This library cannot be initialized twice")
       End If
       ' A wrong key or a corrupt chunk throws here, before the flag is cleared.
@@ -171,7 +171,7 @@ Namespace EasyIntegration
       'set the developer license
       'Now check if license is valid
       Me.IsLicenseValid()
-      Me.bComInitializeCalled = False
+      Me._canInitialize = False
     End Sub
     ''' <summary>
     ''' Decrypts the byte array containing the encrypted object
@@ -187,9 +187,9 @@ Namespace EasyIntegration
       Dim mybytearray As Byte() = encryptedChunk
       ' The bytes are turned into base64 text because DecryptString takes a string.
       Dim jsn As String = aes.DecryptString(Convert.ToBase64String(mybytearray), chunkKey)
-      Me.bcomInitChunk = JsonHelper.JsonDeserialize(Of TLLInitChunk)(jsn)
-      Me.LicenseVerificator.SetPublicKey(Me.bcomInitChunk.PublicKey)
-      Me.LicenseVerificator.ObfuscationPassword = Me.bcomInitChunk.ObfuscationPass
+      Me._initChunk = JsonHelper.JsonDeserialize(Of TLLInitChunk)(jsn)
+      Me.LicenseVerificator.SetPublicKey(Me._initChunk.PublicKey)
+      Me.LicenseVerificator.ObfuscationPassword = Me._initChunk.ObfuscationPass
     End Sub
     ''' <summary>
     ''' Sets up the class for use
@@ -252,11 +252,11 @@ Namespace EasyIntegration
       Get
         ' Nothing until a verification has produced a license, and reset to Nothing by
         ' DeleteLicenseInRegistry.
-        Return Me.balicense
+        Return Me._license
       End Get
     End Property
 
-    Private balicense As License
+    Private _license As License
 
     ''' <summary>
     ''' Check if license is valid. If true, you can call the MyLicense.GetEntry() to get the license
@@ -271,7 +271,7 @@ Namespace EasyIntegration
       If Not reg Is Nothing Then
         ' The registry holds raw bytes; the verifier takes the base64 form.
         Dim licensestring As String = Convert.ToBase64String(reg)
-        If Me.LicenseVerificator.VerifyLicenseString(licensestring, Me.LastVerificationResult, Me.balicense) Then
+        If Me.LicenseVerificator.VerifyLicenseString(licensestring, Me.LastVerificationResult, Me._license) Then
           ' On success the text is replaced with SUCCESS, whatever the verifier left in it.
           Me.LastVerificationResult = "SUCCESS"
           Return True
@@ -332,7 +332,7 @@ Namespace EasyIntegration
           End Try
         End If
         'verify license string first
-        If Me.LicenseVerificator.VerifyLicenseString(strLicense, lastvr, Me.balicense) Then 'will load license object inside and also record that license string is fine
+        If Me.LicenseVerificator.VerifyLicenseString(strLicense, lastvr, Me._license) Then 'will load license object inside and also record that license string is fine
           'save license in registry
           Dim licensebytes() As Byte = Convert.FromBase64String(strLicense.Replace(" "c, "+"c)) 'should never fail since license string was verified. If passed because of timeout, the act function would have thrown an error so there is no point to test for that
           ' Written only after verification succeeded. The bytes are stored raw, and
@@ -535,7 +535,7 @@ Namespace EasyIntegration
     ''' <summary>
     ''' Passes the status to the worker thread, because the thread start routine takes no argument.
     ''' </summary>
-    Private BStrUsageStatus As String = String.Empty
+    Private _usageStatus As String = String.Empty
     ''' <summary>
     ''' Field initializers run before any constructor body, so this exists when a constructor
     ''' decrypts the chunk.
@@ -543,13 +543,13 @@ Namespace EasyIntegration
     Private aes As New Rijndael
     Public Sub AsyncSendUsageInfo(Optional ByVal strUsageStatus As String = "")
       'async
-      BStrUsageStatus = strUsageStatus
+      _usageStatus = strUsageStatus
       Dim t As New System.Threading.Thread(AddressOf SendUsageInfo)
       t.TrySetApartmentState(Threading.ApartmentState.STA)
       t.Start()
     End Sub
     Private Sub SendUsageInfo()
-      Dim UsageStatus As String = Me.BStrUsageStatus
+      Dim UsageStatus As String = Me._usageStatus
       Dim licensetype As String = Me.GetLicenseType()
       Dim currentversion As String = "UNDEFINED"
       Try
@@ -586,7 +586,7 @@ Namespace EasyIntegration
         ' under HKEY_CURRENT_USER, so both must name the same key. If the key or the value is
         ' missing, this returns False and the loaded license is kept.
         Microsoft.Win32.Registry.CurrentUser.OpenSubKey(Me.InitChunk.RegistryKey.Substring(1), True).DeleteValue(Me.InitChunk.RegistryValueName)
-        Me.balicense = Nothing
+        Me._license = Nothing
         Return True
       Catch
         Return False
