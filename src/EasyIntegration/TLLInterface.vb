@@ -184,10 +184,9 @@ Namespace EasyIntegration
     ''' </param>
     ''' <remarks></remarks>
     Private Sub InitializeLibrary(ByVal encryptedChunk As Byte(), ByVal chunkKey As String)
-      Dim mybytearray As Byte() = encryptedChunk
       ' The bytes are turned into base64 text because DecryptString takes a string.
-      Dim jsn As String = aes.DecryptString(Convert.ToBase64String(mybytearray), chunkKey)
-      Me._initChunk = JsonHelper.JsonDeserialize(Of TLLInitChunk)(jsn)
+      Dim json As String = aes.DecryptString(Convert.ToBase64String(encryptedChunk), chunkKey)
+      Me._initChunk = JsonHelper.JsonDeserialize(Of TLLInitChunk)(json)
       Me.LicenseVerificator.SetPublicKey(Me._initChunk.PublicKey)
       Me.LicenseVerificator.ObfuscationPassword = Me._initChunk.ObfuscationPass
     End Sub
@@ -354,12 +353,12 @@ Namespace EasyIntegration
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Function ActivateTrial(Optional ByVal Email As String = "") As String
-      Dim str As String = "HardwareID=" & GetActualHardwareID() & "&ProductID=" & Me.InitChunk.ProductID
+      Dim post As String = "HardwareID=" & GetActualHardwareID() & "&ProductID=" & Me.InitChunk.ProductID
       ' Email is sent only when one is given.
       If Email <> String.Empty Then
-        str &= "&Email=" & Email
+        post &= "&Email=" & Email
       End If
-      Dim response = ActivationWebClient.GetHTML(Me.InitChunk.APIURL, str, Convert.ToString("XF5PV1oaUk9PX0BO"))
+      Dim response = ActivationWebClient.GetHTML(Me.InitChunk.APIURL, post, "XF5PV1oaUk9PX0BO")
       ' The server reply is taken as license text. Any reply that does not verify, such as an
       ' error message, is returned to the caller unchanged.
       If Me.Register(response) = "SUCCESS" Then
@@ -393,8 +392,8 @@ Namespace EasyIntegration
     ''' <returns>Returns the string "SUCCESS" if activation was a success. Returns anything else if the version is no longer valid, or on a webexception, or if the activation failed</returns>
     ''' <remarks></remarks>
     Public Function ActivateHWID() As String
-      Dim str As String = "HardwareID=" & GetActualHardwareID() & "&ProductID=" & Me.InitChunk.ProductID
-      Dim response = ActivationWebClient.GetHTML(Me.InitChunk.APIURL, str, Convert.ToString("XF5PV1oaUk9PX0BO"))
+      Dim post As String = "HardwareID=" & GetActualHardwareID() & "&ProductID=" & Me.InitChunk.ProductID
+      Dim response = ActivationWebClient.GetHTML(Me.InitChunk.APIURL, post, "XF5PV1oaUk9PX0BO")
       If Me.Register(response) = "SUCCESS" Then
         Return "SUCCESS"
       Else
@@ -484,8 +483,8 @@ Namespace EasyIntegration
     Public Function ActivateSerial(ByVal serial As String, Optional ByVal name As String = "", Optional surname As String = "", Optional email As String = "") As String
       ' Empty name, surname and email are still sent, as empty fields. ProductID is not part of
       ' this request.
-      Dim str As String = String.Concat(Convert.ToString(String.Concat(Convert.ToString(String.Concat(Convert.ToString(String.Concat(Convert.ToString("HardwareID="), Me.GetActualHardwareID(), Convert.ToString("&LicenseKey="))), serial, Convert.ToString("&Name="))), name, Convert.ToString("&Surname="))), surname, Convert.ToString("&Email="), email)
-      Dim response As String = ActivationWebClient.GetHTML(Me.InitChunk.APIURL, str, Convert.ToString("XF5PV1oaUk9PX0BO"))
+      Dim post As String = "HardwareID=" & Me.GetActualHardwareID() & "&LicenseKey=" & serial & "&Name=" & name & "&Surname=" & surname & "&Email=" & email
+      Dim response As String = ActivationWebClient.GetHTML(Me.InitChunk.APIURL, post, "XF5PV1oaUk9PX0BO")
       If Me.Register(response) = "SUCCESS" Then
         Return "SUCCESS"
       Else
@@ -498,8 +497,8 @@ Namespace EasyIntegration
     ''' <returns>Returns success if deactivation succeeded</returns>
     ''' <remarks></remarks>
     Public Function DeactivateLicense() As String
-      Dim str As String = "HardwareID=" & GetActualHardwareID() & "&ProductID=" & Me.InitChunk.ProductID
-      Dim response = ActivationWebClient.GetHTML(Me.InitChunk.APIURL, str, "c0uohUNJbGNAZU10U15UClZVXVMhckVQVF1TQDN1ZU9ffnohXVhOVwo=")
+      Dim post As String = "HardwareID=" & GetActualHardwareID() & "&ProductID=" & Me.InitChunk.ProductID
+      Dim response = ActivationWebClient.GetHTML(Me.InitChunk.APIURL, post, "c0uohUNJbGNAZU10U15UClZVXVMhckVQVF1TQDN1ZU9ffnohXVhOVwo=")
       ' The local license is removed only on an exact "SUCCESS" reply. Any other reply leaves it
       ' in place.
       If response = "SUCCESS" Then
@@ -518,8 +517,8 @@ Namespace EasyIntegration
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Function OnlineRevocationCheck() As Boolean
-      Dim str As String = "HardwareID=" & GetActualHardwareID() & "&ProductID=" & Me.InitChunk.ProductID
-      Dim response = ActivationWebClient.GetHTML(Me.InitChunk.APIURL, str, Convert.ToString("c0uohUNJbGNAZU10U15UClZVXVMhckVQVFhMWV4n"))
+      Dim post As String = "HardwareID=" & GetActualHardwareID() & "&ProductID=" & Me.InitChunk.ProductID
+      Dim response = ActivationWebClient.GetHTML(Me.InitChunk.APIURL, post, "c0uohUNJbGNAZU10U15UClZVXVMhckVQVFhMWV4n")
       ' A reply starting with TOKEN counts as valid, and only the three named replies delete the
       ' local license.
       If response.StartsWith("TOKEN") Then
@@ -558,8 +557,8 @@ Namespace EasyIntegration
         currentversion = System.Reflection.Assembly.GetEntryAssembly.GetName.Version.ToString
       Catch
       End Try
-      Dim post As String = String.Concat(Convert.ToString(String.Concat(Convert.ToString(String.Concat(Convert.ToString(String.Concat(New String() {Convert.ToString("HardwareID="), Me.GetActualHardwareID(), Convert.ToString("&ProductID="), Me.InitChunk.ProductID, Convert.ToString("&KeyType=")})), licensetype, Convert.ToString("&Version="))), currentversion, Convert.ToString("&Status="))), UsageStatus)
-      ActivationWebClient.GetHTML(Me.InitChunk.APIURL, post, Convert.ToString("XF5PV1oaUk9PX0BO"))
+      Dim post As String = "HardwareID=" & Me.GetActualHardwareID() & "&ProductID=" & Me.InitChunk.ProductID & "&KeyType=" & licensetype & "&Version=" & currentversion & "&Status=" & UsageStatus
+      ActivationWebClient.GetHTML(Me.InitChunk.APIURL, post, "XF5PV1oaUk9PX0BO")
     End Sub
     Private Function GetLicenseType() As String
       ' "ERROR" means no license is loaded: no verification has produced one yet, or the license
