@@ -22,12 +22,12 @@ Partial Class RegistrationForm
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.Imagebox2 = New System.Windows.Forms.PictureBox
+        Me.PictureboxIcon = New System.Windows.Forms.PictureBox
         Me.ButtonBuyNow = New System.Windows.Forms.Button
         Me.GroupboxActivationCode = New System.Windows.Forms.GroupBox
         Me.LabelActivationCode = New System.Windows.Forms.Label
         Me.TextboxActivationCode = New System.Windows.Forms.TextBox
-        Me.Panel4 = New System.Windows.Forms.Panel
+        Me.PanelAdvancedOptions = New System.Windows.Forms.Panel
         Me.GroupboxDetails = New System.Windows.Forms.GroupBox
         Me.LabelDetails = New System.Windows.Forms.Label
         Me.LabelName = New System.Windows.Forms.Label
@@ -39,19 +39,19 @@ Partial Class RegistrationForm
         Me.LabelResult = New System.Windows.Forms.Label
         Me.ButtonRegister = New System.Windows.Forms.Button
         Me.ButtonClose = New System.Windows.Forms.Button
-        CType(Me.Imagebox2, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.PictureboxIcon, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.GroupboxActivationCode.SuspendLayout()
-        Me.Panel4.SuspendLayout()
+        Me.PanelAdvancedOptions.SuspendLayout()
         Me.GroupboxDetails.SuspendLayout()
         Me.SuspendLayout()
         '
-        'Imagebox2
+        'PictureboxIcon
         '
-        Me.Imagebox2.Location = New System.Drawing.Point(12, 12)
-        Me.Imagebox2.Name = "Imagebox2"
-        Me.Imagebox2.Size = New System.Drawing.Size(128, 128)
-        Me.Imagebox2.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom
-        Me.Imagebox2.TabStop = False
+        Me.PictureboxIcon.Location = New System.Drawing.Point(12, 12)
+        Me.PictureboxIcon.Name = "PictureboxIcon"
+        Me.PictureboxIcon.Size = New System.Drawing.Size(128, 128)
+        Me.PictureboxIcon.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom
+        Me.PictureboxIcon.TabStop = False
         '
         'ButtonBuyNow
         '
@@ -83,13 +83,13 @@ Partial Class RegistrationForm
         Me.TextboxActivationCode.Size = New System.Drawing.Size(338, 23)
         Me.TextboxActivationCode.TabIndex = 0
         '
-        'Panel4
+        'PanelAdvancedOptions
         '
-        Me.Panel4.Controls.Add(Me.GroupboxDetails)
-        Me.Panel4.Location = New System.Drawing.Point(150, 108)
-        Me.Panel4.Name = "Panel4"
-        Me.Panel4.Size = New System.Drawing.Size(358, 145)
-        Me.Panel4.TabIndex = 1
+        Me.PanelAdvancedOptions.Controls.Add(Me.GroupboxDetails)
+        Me.PanelAdvancedOptions.Location = New System.Drawing.Point(150, 108)
+        Me.PanelAdvancedOptions.Name = "PanelAdvancedOptions"
+        Me.PanelAdvancedOptions.Size = New System.Drawing.Size(358, 145)
+        Me.PanelAdvancedOptions.TabIndex = 1
         '
         'GroupboxDetails
         '
@@ -175,10 +175,10 @@ Partial Class RegistrationForm
         Me.AcceptButton = Me.ButtonRegister
         Me.CancelButton = Me.ButtonClose
         Me.ClientSize = New System.Drawing.Size(520, 367)
-        Me.Controls.Add(Me.Imagebox2)
+        Me.Controls.Add(Me.PictureboxIcon)
         Me.Controls.Add(Me.ButtonBuyNow)
         Me.Controls.Add(Me.GroupboxActivationCode)
-        Me.Controls.Add(Me.Panel4)
+        Me.Controls.Add(Me.PanelAdvancedOptions)
         Me.Controls.Add(Me.LabelResult)
         Me.Controls.Add(Me.ButtonRegister)
         Me.Controls.Add(Me.ButtonClose)
@@ -188,21 +188,21 @@ Partial Class RegistrationForm
         Me.Name = "RegistrationForm"
         Me.ShowInTaskbar = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
-        CType(Me.Imagebox2, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.PictureboxIcon, System.ComponentModel.ISupportInitialize).EndInit()
         Me.GroupboxActivationCode.ResumeLayout(False)
         Me.GroupboxActivationCode.PerformLayout()
-        Me.Panel4.ResumeLayout(False)
+        Me.PanelAdvancedOptions.ResumeLayout(False)
         Me.GroupboxDetails.ResumeLayout(False)
         Me.GroupboxDetails.PerformLayout()
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents Imagebox2 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureboxIcon As System.Windows.Forms.PictureBox
     Friend WithEvents ButtonBuyNow As System.Windows.Forms.Button
     Friend WithEvents GroupboxActivationCode As System.Windows.Forms.GroupBox
     Friend WithEvents LabelActivationCode As System.Windows.Forms.Label
     Friend WithEvents TextboxActivationCode As System.Windows.Forms.TextBox
-    Friend WithEvents Panel4 As System.Windows.Forms.Panel
+    Friend WithEvents PanelAdvancedOptions As System.Windows.Forms.Panel
     Friend WithEvents GroupboxDetails As System.Windows.Forms.GroupBox
     Friend WithEvents LabelDetails As System.Windows.Forms.Label
     Friend WithEvents LabelName As System.Windows.Forms.Label

@@ -429,11 +429,11 @@ Namespace EasyIntegration
       End If
 
       If Me.RegistrationFormConfig.Icon IsNot Nothing Then
-        form.Imagebox2.Image = Me.RegistrationFormConfig.Icon
+        form.PictureboxIcon.Image = Me.RegistrationFormConfig.Icon
       End If
 
       If Me.RegistrationFormConfig.HideAdvancedOptions Then
-        form.Panel4.Visible = False
+        form.PanelAdvancedOptions.Visible = False
       End If
 
       form.SetDisableOnlineActivation(Me.RegistrationFormConfig.DisableAutomaticOnlineActivation)
@@ -459,11 +459,11 @@ Namespace EasyIntegration
       End If
 
       If Me.RegistrationFormConfig.Icon IsNot Nothing Then
-        form.Imagebox2.Image = Me.RegistrationFormConfig.Icon
+        form.PictureboxIcon.Image = Me.RegistrationFormConfig.Icon
       End If
 
       If Me.RegistrationFormConfig.HideAdvancedOptions Then
-        form.Panel4.Visible = False
+        form.PanelAdvancedOptions.Visible = False
       End If
       form.SetDisableOnlineActivation(Me.RegistrationFormConfig.DisableAutomaticOnlineActivation)
       form.Owner = Me.RegistrationFormConfig.Owner
