@@ -106,32 +106,31 @@ Public Class HardwareID
       info &= Me.GetUniquePCInfo
     End If
     Dim hwidbytes() As Byte = Hashes.StringHashBytes("1WhS11iiT3leaUhHQ082EXotZ7NlLz4ColPuoiURj04=", info, hwidsalt)
-    Dim lNumbers As New List(Of Integer)
-    Dim BB As Integer
+    Dim numbers As New List(Of Integer)
+    Dim number As Integer
     ' Each hash byte gives exactly one character, so the ID is as long as the hash.
     For i As Integer = 0 To hwidbytes.Length - 1
-      BB = CType(hwidbytes(i), Integer)
+      number = hwidbytes(i)
       ' Folds a byte into 0..34. For example, 200 Mod 35 = 25 and 99 Mod 35 = 29, while 34 stays
       ' 34.
-      If BB > 34 Then
+      If number > 34 Then
         'if number greater than 34 mod it with 35
-        BB = CType((BB Mod 35), Integer)
+        number = number Mod 35
       End If
-      lNumbers.Add(BB)
+      numbers.Add(number)
     Next
-    Dim lID As String = String.Empty
-    For i As Integer = 0 To lNumbers.Count - 1
-      Dim Cval As Integer = lNumbers(i)
+    Dim id As String = String.Empty
+    For i As Integer = 0 To numbers.Count - 1
+      Dim value As Integer = numbers(i)
       ' 0..25 become letters A..Z and 26..34 become digits 0..8. So 25 gives "Z", 29 gives "3",
       ' and 0 gives "A". The digit 9 never appears.
-      If Cval > 25 Then
-        lID = lID & CStr(Cval - 26)
+      If value > 25 Then
+        id &= CStr(value - 26)
       Else
-        Dim ChrVal As Integer = Cval + 65
-        lID &= System.Convert.ToChar(ChrVal)
+        id &= System.Convert.ToChar(value + 65)
       End If
     Next
-    Return lID
+    Return id
   End Function
 
   ''' <summary>
@@ -141,7 +140,7 @@ Public Class HardwareID
   Private Function GetMotherboardProduct() As String
     Dim results As String = String.Empty
     Try
-      Dim moSearcher As New ManagementObjectSearcher(StringDecoder.Decode(-724941964), "SELECT * FROM " & "Win32_BaseBoard")
+      Dim moSearcher As New ManagementObjectSearcher(StringDecoder.Decode(-724941964), "SELECT * FROM Win32_BaseBoard")
       For Each moIterator As ManagementObject In moSearcher.Get
         results &= moIterator("QGJKQFM8KUJ1bFw/UkhJ").ToString
       Next
@@ -153,7 +152,7 @@ Public Class HardwareID
   Private Function GetMotherBoardSerialNumber() As String
     Dim results As String = String.Empty
     Try
-      Dim moSearcher As New ManagementObjectSearcher(StringDecoder.Decode(-724941964), "SELECT * FROM " & "Win32_BaseBoard")
+      Dim moSearcher As New ManagementObjectSearcher(StringDecoder.Decode(-724941964), "SELECT * FROM Win32_BaseBoard")
       For Each moIterator As ManagementObject In moSearcher.Get
         results &= moIterator("Z2ZYbGNSZEBpb1QkTEdC").ToString
       Next
@@ -165,7 +164,7 @@ Public Class HardwareID
   Private Function GetBIOSSerialNumber() As String
     Dim results As String = String.Empty
     Try
-      Dim moSearcher As New ManagementObjectSearcher(StringDecoder.Decode(-724941964), "SELECT * FROM " & "Win32_BIOS")
+      Dim moSearcher As New ManagementObjectSearcher(StringDecoder.Decode(-724941964), "SELECT * FROM Win32_BIOS")
       For Each moIterator As ManagementObject In moSearcher.Get
         results &= moIterator("Z2ZYbGNSZEBpb1QkTEdC").ToString
       Next
@@ -177,7 +176,7 @@ Public Class HardwareID
   Private Function GetCPUInfoSerialNumber() As String
     Dim results As String = String.Empty
     Try
-      Dim moSearcher As New ManagementObjectSearcher(StringDecoder.Decode(-724941964), "SELECT * FROM " & "Win32_Processor")
+      Dim moSearcher As New ManagementObjectSearcher(StringDecoder.Decode(-724941964), "SELECT * FROM Win32_Processor")
       For Each moIterator As ManagementObject In moSearcher.Get
         results &= moIterator("Z2ZYbGNSZEBpb1QkTEdC").ToString
       Next
@@ -189,7 +188,7 @@ Public Class HardwareID
   Private Function GetCPUInfoProcessorID() As String
     Dim results As String = String.Empty
     Try
-      Dim moSearcher As New ManagementObjectSearcher(StringDecoder.Decode(-724941964), "SELECT * FROM " & "Win32_Processor")
+      Dim moSearcher As New ManagementObjectSearcher(StringDecoder.Decode(-724941964), "SELECT * FROM Win32_Processor")
       For Each moIterator As ManagementObject In moSearcher.Get
         results &= moIterator("ProcessorID").ToString
       Next
@@ -198,10 +197,10 @@ Public Class HardwareID
     Return results
   End Function
 
-  Private Function GetCPUInfoName()
+  Private Function GetCPUInfoName() As String
     Dim results As String = String.Empty
     Try
-      Dim moSearcher As New ManagementObjectSearcher(StringDecoder.Decode(-724941964), "SELECT * FROM " & "Win32_Processor")
+      Dim moSearcher As New ManagementObjectSearcher(StringDecoder.Decode(-724941964), "SELECT * FROM Win32_Processor")
       For Each moIterator As ManagementObject In moSearcher.Get
         results &= moIterator("SXhRZVpOdFNPSSZvalhO" + "Rl9C").ToString
       Next
