@@ -1,6 +1,5 @@
 Imports System.Security.Cryptography
 Imports System.Text
-Imports System.Text.UnicodeEncoding
 
 Partial Friend NotInheritable Class RsaCipher
     'IMPLEMENTATION OF RSA PKE USING:C#Code for public key encryption and decryption algorithm
@@ -75,28 +74,21 @@ Partial Friend NotInheritable Class RsaCipher
     Public Shared Function VerifyText(ByVal plaintext As String, ByVal publicKey As String, ByVal partnerCheckSumDigest As Byte()) As Boolean
         'NOTE:  This is a string overload
 
-        Dim pu As Byte()
-
         ' The key string is passed on as its UTF-8 bytes and is not parsed here.
-        pu = System.Text.Encoding.UTF8.GetBytes(publicKey)
-
-        Return VerifyViaHost(plaintext, pu, partnerCheckSumDigest)
+        Return VerifyViaHost(plaintext, System.Text.Encoding.UTF8.GetBytes(publicKey), partnerCheckSumDigest)
 
     End Function
 
     Public Shared Function VerifyBase64Text(ByVal plaintext As String, ByVal publicKey As String, ByVal partnerCheckSumDigestBase64 As String) As Boolean
         'NOTE:  This is a string overload
 
-        Dim pu As Byte()
-        Dim pc As Byte()
-
-        pu = System.Text.Encoding.UTF8.GetBytes(publicKey)
+        Dim publicKeyBytes As Byte() = System.Text.Encoding.UTF8.GetBytes(publicKey)
 
         ' Invalid Base64 throws FormatException, which is not caught here.
-        pc = System.Convert.FromBase64String(partnerCheckSumDigestBase64.Replace(" "c, "+"c))
+        Dim partnerCheckSumDigest As Byte() = System.Convert.FromBase64String(partnerCheckSumDigestBase64.Replace(" "c, "+"c))
         'Line above restores plus signs that URL decoding turned into spaces
 
-        Return VerifyViaHost(plaintext, pu, pc)
+        Return VerifyViaHost(plaintext, publicKeyBytes, partnerCheckSumDigest)
 
     End Function
 

@@ -1,5 +1,4 @@
 Partial Friend NotInheritable Class RsaKeyPair
-    Inherits Object
 
 #Region "VARIABLES"
     Private _tag As String = String.Empty
