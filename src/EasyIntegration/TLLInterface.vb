@@ -206,8 +206,7 @@ Namespace EasyIntegration
       Me.RegistrationFormTranslations.Add("Enter your 12 letter activation code here to get the full version!") '3
       Me.RegistrationFormTranslations.Add("Alternatively, you can enter your details below:") '4
       Me.RegistrationFormTranslations.Add("Enter your license information here:") '5
-      ' Index 6.
-      Me.RegistrationFormTranslations.Add("Name:")
+      Me.RegistrationFormTranslations.Add("Name:") '6
       Me.RegistrationFormTranslations.Add("Surname:") '7
       Me.RegistrationFormTranslations.Add("Email:") '8
       Me.RegistrationFormTranslations.Add("Advanced Options") '9
