@@ -411,35 +411,13 @@ Namespace EasyIntegration
     ''' <remarks></remarks>
     Public Overloads Function ShowRegistrationForm(Owner As Form, Optional ByVal Title As String = "", Optional ByVal BuyNowURL As String = "", Optional ByVal Icon As Image = Nothing, Optional ByVal HideAdvancedOptions As Boolean = False) As DialogResult
       ' The arguments are stored in RegistrationFormConfig, so they carry over to later calls of
-      ' the parameterless overload.
-      Dim form As New RegistrationForm
+      ' the parameterless overload, which shows the form from them.
       Me.RegistrationFormConfig.Title = Title
       Me.RegistrationFormConfig.Owner = Owner
       Me.RegistrationFormConfig.BuyNowURL = BuyNowURL
       Me.RegistrationFormConfig.HideAdvancedOptions = HideAdvancedOptions
       Me.RegistrationFormConfig.Icon = Icon
-      ' An empty title keeps the form's own title text.
-      If Me.RegistrationFormConfig.Title <> String.Empty Then
-        form.Text = Me.RegistrationFormConfig.Title
-      End If
-
-      If Me.RegistrationFormConfig.BuyNowURL <> String.Empty Then
-        form.SetBuyNowLink(Me.RegistrationFormConfig.BuyNowURL)
-      End If
-
-      If Me.RegistrationFormConfig.Icon IsNot Nothing Then
-        form.PictureboxIcon.Image = Me.RegistrationFormConfig.Icon
-      End If
-
-      If Me.RegistrationFormConfig.HideAdvancedOptions Then
-        form.PanelAdvancedOptions.Visible = False
-      End If
-
-      form.SetDisableOnlineActivation(Me.RegistrationFormConfig.DisableAutomaticOnlineActivation)
-      form.Owner = Me.RegistrationFormConfig.Owner
-      form.SetLicensingInterface(Me)
-      form.SetTranslations(Me.RegistrationFormTranslations)
-      Return form.ShowDialog
+      Return Me.ShowRegistrationForm()
     End Function
 
     ''' <summary>
@@ -449,6 +427,7 @@ Namespace EasyIntegration
     ''' <remarks></remarks>
     Public Overloads Function ShowRegistrationForm() As DialogResult
       Dim form As New RegistrationForm
+      ' An empty title keeps the form's own title text.
       If Me.RegistrationFormConfig.Title <> String.Empty Then
         form.Text = Me.RegistrationFormConfig.Title
       End If
